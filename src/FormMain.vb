@@ -584,7 +584,7 @@ Public Class FormMain
 
         ' Either process may be Nothing or already exited, and the Try swallows that.
         Try
-            process1.Kill()
+            If Not process1.HasExited Then process1.Kill()
             process2.Kill()
         Catch ex As Exception
         End Try
@@ -628,7 +628,7 @@ Public Class FormMain
         ' In debugging mode the programs are left running when the match stops.
         If Not CheckBoxDebug.Checked Then
             Try
-                process1.Kill()
+                If Not process1.HasExited Then process1.Kill()
                 process2.Kill()
             Catch ex As Exception
             End Try
