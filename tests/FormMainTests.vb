@@ -78,6 +78,16 @@ Public Class FormMainTests
         Play(1)
     End Sub
 
+    ' Starts a duel of globes against missiles, which lasts 200 turns, at 50 milliseconds a turn,
+    ' and lets it run for a second.
+    Private Sub StartLongDuel()
+        Pick(1, Scripted("globe", "5"))
+        Pick(2, Scripted("missile", "1"))
+        form.TextBoxSpeed.Text = "50"
+        form.ButtonStart.PerformClick()
+        Pump(1)
+    End Sub
+
     Private Function Contestant(player As Integer) As Process
         Return GetType(FormMain).GetField("process" & player, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
     End Function
@@ -178,19 +188,15 @@ Public Class FormMainTests
 
     <Fact>
     Public Sub StopMatchEndsBothProgramsUnlessDebugging()
-        Pick(1, Scripted("globe", "5"))
-        Pick(2, Scripted("missile", "1"))
-        form.TextBoxSpeed.Text = "50"
-        form.ButtonStart.PerformClick()
-        Pump(1)
+        StartLongDuel()
+        Assert.Equal(50, form.TimerMain.Interval)
         form.ButtonStop.PerformClick()
         Assert.False(form.TimerMain.Enabled)
         Assert.True(Ended(1) And Ended(2))
         Assert.Contains("[", Log())
 
         form.CheckBoxDebug.Checked = True
-        form.ButtonStart.PerformClick()
-        Pump(1)
+        StartLongDuel()
         form.ButtonStop.PerformClick()
         Assert.False(Contestant(1).HasExited Or Contestant(2).HasExited)
         Contestant(1).Kill()
@@ -207,11 +213,7 @@ Public Class FormMainTests
 
     <Fact>
     Public Sub ClosingTheWindowEndsBothPrograms()
-        Pick(1, Scripted("globe", "5"))
-        Pick(2, Scripted("missile", "1"))
-        form.TextBoxSpeed.Text = "50"
-        form.ButtonStart.PerformClick()
-        Pump(1)
+        StartLongDuel()
         form.Close()
         Assert.True(Ended(1) And Ended(2))
         Assert.EndsWith("== Log stopped ==" & Environment.NewLine & " " & Environment.NewLine, Log())
