@@ -13,11 +13,11 @@ Module Contestant
             Do While outcome = 0 And turns < 200
                 Console.WriteLine(random.Next(1, 9))
                 Console.Out.Flush()
-                Dim answer(7) As String
-                For line As Integer = 0 To 7
-                    answer(line) = Console.ReadLine()
+                Dim answer As String = Nothing
+                For line As Integer = 1 To 8
+                    answer = Console.ReadLine()
                 Next
-                outcome = Integer.Parse(answer(7))
+                outcome = Integer.Parse(answer)
                 turns += 1
             Loop
             Console.Error.WriteLine("Duel " & duel & " over after " & turns & " turns, outcome " & outcome)
