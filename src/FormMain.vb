@@ -85,8 +85,8 @@ Public Class FormMain
 
     Private Sub ButtonStart_Click(sender As System.Object, e As System.EventArgs) Handles ButtonStart.Click
         ButtonStart.Enabled = False
-        Match()
         StartMatchLog()
+        Match()
     End Sub
 
     Private Sub Match()
@@ -96,9 +96,15 @@ Public Class FormMain
         Dim startInfo1 As New ProcessStartInfo
         Dim startInfo2 As New ProcessStartInfo
 
-        numMatches = TextBoxMatches.Text
-        ' The pause between turns, in milliseconds. It must be at least 1.
-        TimerMain.Interval = TextBoxSpeed.Text
+        Try
+            numMatches = TextBoxMatches.Text
+            ' The pause between turns, in milliseconds. It must be at least 1.
+            TimerMain.Interval = TextBoxSpeed.Text
+        Catch ex As Exception
+            MessageBox.Show("Cannot start the match. Original error: " & ex.Message)
+            StopMatch()
+            Exit Sub
+        End Try
 
         resetStats()
         TextBoxConsole1.Text = ""
@@ -212,10 +218,10 @@ Public Class FormMain
         Dim player2healPoint As Integer = 0
 
         ' ReadLine blocks the UI thread until the player writes a line. It returns Nothing when
-        ' the program's output closes, which fails IsNumeric and stops the match.
+        ' the program's output closes, which fails TryParse and stops the match.
         Dim input1 As String = process1.StandardOutput.ReadLine
 
-        If Not IsNumeric(input1) Then
+        If Not Integer.TryParse(input1, player1pick) Then
             AppendTextbox(1, "Invalid output: " + input1)
             StopMatch()
             Exit Sub
@@ -234,7 +240,7 @@ Public Class FormMain
         ' until both are in, so neither sees the other's move for the turn.
         Dim input2 As String = process2.StandardOutput.ReadLine
 
-        If Not IsNumeric(input2) Then
+        If Not Integer.TryParse(input2, player2pick) Then
             AppendTextbox(2, "Invalid output: " + input2)
             StopMatch()
             Exit Sub
@@ -415,7 +421,8 @@ Public Class FormMain
             writeTo(1, 0)
         End If
         ' Outcome codes are from the receiving player's view: 0 the duel goes on, 1 this player
-        ' won, 2 this player lost, 3 both fell. That is why player 2's block below swaps 1 and 2.
+        ' won, 2 this player lost, 3 both fell or the 200th turn ended in a tie. That is why player
+        ' 2's block below swaps 1 and 2.
         If player1health <= 0 Then
             If player2health <= 0 Then
                 writeTo(1, 3)
@@ -424,6 +431,8 @@ Public Class FormMain
             End If
         ElseIf player2health <= 0 Then
             writeTo(1, 1)
+        ElseIf numActions + 1 >= 200 Then
+            writeTo(1, 3)
         Else
             writeTo(1, 0)
         End If
@@ -459,6 +468,8 @@ Public Class FormMain
             End If
         ElseIf player2health <= 0 Then
             writeTo(2, 2)
+        ElseIf numActions + 1 >= 200 Then
+            writeTo(2, 3)
         Else
             writeTo(2, 0)
         End If
@@ -507,8 +518,8 @@ Public Class FormMain
                 LabelScore1.Text = "Player 1 Score: " + scorePlayer1.ToString
             End If
         End If
-        ' A duel that reaches 200 turns counts as a tie.
-        If numActions >= 200 Then
+        ' A duel that reaches 200 turns with both players standing counts as a tie.
+        If numActions >= 200 And Not result Then
             result = True
             scoreTies += 1
             LabelResult.Text = "Round ends in a tie!"
@@ -657,9 +668,11 @@ Public Class FormMain
     Private Sub StopMatchLog()
         If CheckBoxLog.Checked Then
             Try
-                logFile.WriteLine("== Log stopped ==")
-                logFile.WriteLine(" ")
-                logFile.Close()
+                SyncLock logFile
+                    logFile.WriteLine("== Log stopped ==")
+                    logFile.WriteLine(" ")
+                    logFile.Close()
+                End SyncLock
             Catch ex As Exception
             End Try
         End If
@@ -668,10 +681,13 @@ Public Class FormMain
     Private Sub LogWrite(line As String)
         If CheckBoxLog.Checked Then
             Try
-                logFile.WriteLine(line)
-                ' Flushing after every line keeps the log complete if the program is closed or
-                ' killed mid-match.
-                logFile.Flush()
+                ' Standard-error lines are logged from another thread, so writes take turns.
+                SyncLock logFile
+                    logFile.WriteLine(line)
+                    ' Flushing after every line keeps the log complete if the program is closed or
+                    ' killed mid-match.
+                    logFile.Flush()
+                End SyncLock
             Catch ex As Exception
             End Try
         End If

@@ -96,6 +96,16 @@ Public Class FormMainTests
         Return Contestant(player).WaitForExit(5000)
     End Function
 
+    ' Clicks the button and returns the text of the message box that it shows.
+    Private Function Message(button As Button) As String
+        Dim text As String = Nothing
+        ClickAndAnswer(button, Sub(box)
+                                   text = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
+                                   box.Close()
+                               End Sub)
+        Return text
+    End Function
+
     ' The log of the picked pair, from its last start on.
     Private Function Log() As String
         Dim text As String = File.ReadAllText(Path.Combine(folder, "log-" & form.LabelFileName1.Text & "-" & form.LabelFileName2.Text & ".txt"))
@@ -153,12 +163,18 @@ Public Class FormMainTests
             Where(Function(line) line.StartsWith("Player 1 damaged player 2:")).Take(7).Select(Function(line) CInt(line.Split(":"c)(1))))
         Assert.Equal("Player 1 wins!", form.LabelResult.Text)
 
-        ' A globe stops missiles, and 200 turns make a tie.
+        ' A globe stops missiles, and 200 turns make a tie, which ends both scripts with outcome 3.
         Duel("5", "1")
         Assert.Equal("Health: 100", form.LabelHealth1.Text)
         Assert.Equal("Round ends in a tie!", form.LabelResult.Text)
         Assert.Equal("Ties: 1", form.LabelTies.Text)
         Assert.Equal(200, Log().Split({"Player 2: Magic Missile"}, StringSplitOptions.None).Length - 1)
+        Assert.True(Ended(1) And Ended(2))
+
+        ' A fall on the 200th turn is a win and no tie: 13 daggers after 187 missiles.
+        Duel("5", String.Concat(Enumerable.Repeat("1 ", 187)) & "3")
+        Assert.Equal("Player 2 wins!", form.LabelResult.Text)
+        Assert.Equal("Ties: 0", form.LabelTies.Text)
     End Sub
 
     <Fact>
@@ -166,6 +182,8 @@ Public Class FormMainTests
         Duel("abc", "3")
         Assert.Contains("Invalid output: abc", form.TextBoxConsole1.Text)
         Assert.True(Ended(1) And Ended(2))
+        Duel("1.5", "3")
+        Assert.Contains("Invalid output: 1.5", form.TextBoxConsole1.Text)
 
         Duel("3", "9")
         Assert.Contains("Invalid action: 9", form.TextBoxConsole2.Text)
@@ -175,15 +193,16 @@ Public Class FormMainTests
         Assert.EndsWith("Invalid output: " & Environment.NewLine & "Match stopped!" & Environment.NewLine, form.TextBoxConsole1.Text)
         Assert.True(Ended(2))
 
+        ' An empty duel count is reported, and Start Match can be clicked again.
+        form.TextBoxMatches.Text = ""
+        Assert.StartsWith("Cannot start the match. Original error: ", Message(form.ButtonStart))
+        Assert.True(form.ButtonStart.Enabled)
+
         Dim notes As String = Path.Combine(folder, "notes.txt")
         File.WriteAllText(notes, "not a program")
         Pick(1, notes)
-        Dim message As String = Nothing
-        ClickAndAnswer(form.ButtonStart, Sub(box)
-                                             message = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
-                                             box.Close()
-                                         End Sub)
-        Assert.StartsWith("Cannot execute file from disk. Original error: ", message)
+        form.TextBoxMatches.Text = "1"
+        Assert.StartsWith("Cannot execute file from disk. Original error: ", Message(form.ButtonStart))
     End Sub
 
     <Fact>

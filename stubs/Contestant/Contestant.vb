@@ -1,7 +1,6 @@
 ' A stand-in contestant for the referee: it speaks the referee's protocol and picks its moves at
 ' random. It reads the number of duels; each turn it writes a move from 1 to 8 and reads the eight
-' lines that answer it. A duel is over when the outcome (the eighth line) is not 0, or after 200
-' turns, which the referee counts as a tie.
+' lines that answer it. A duel is over when the outcome (the eighth line) is not 0.
 Module Contestant
 
     Sub Main()
@@ -10,7 +9,7 @@ Module Contestant
         For duel As Integer = 1 To duels
             Dim outcome As Integer = 0
             Dim turns As Integer = 0
-            Do While outcome = 0 And turns < 200
+            Do While outcome = 0
                 Console.WriteLine(random.Next(1, 9))
                 Console.Out.Flush()
                 Dim answer As String = Nothing
