@@ -225,8 +225,6 @@ Public Class FormMain
             AppendTextbox(1, "Invalid output: " + input1)
             StopMatch()
             Exit Sub
-        Else
-            player1pick = Integer.Parse(input1)
         End If
         If player1pick < 1 Or player1pick > 8 Then
             AppendTextbox(1, "Invalid action: " & player1pick)
@@ -244,8 +242,6 @@ Public Class FormMain
             AppendTextbox(2, "Invalid output: " + input2)
             StopMatch()
             Exit Sub
-        Else
-            player2pick = Integer.Parse(input2)
         End If
         If player2pick < 1 Or player2pick > 8 Then
             AppendTextbox(2, "Invalid action: " & player2pick)

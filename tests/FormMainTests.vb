@@ -182,6 +182,7 @@ Public Class FormMainTests
         Duel("abc", "3")
         Assert.Contains("Invalid output: abc", form.TextBoxConsole1.Text)
         Assert.True(Ended(1) And Ended(2))
+
         Duel("1.5", "3")
         Assert.Contains("Invalid output: 1.5", form.TextBoxConsole1.Text)
 
