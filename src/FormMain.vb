@@ -46,7 +46,6 @@ Public Class FormMain
 
     Private Sub ButtonPickFile_Click(sender As System.Object, e As System.EventArgs) Handles ButtonPickFile1.Click
 
-        Dim fileStream As System.IO.Stream
         Dim openFileDialog1 As New OpenFileDialog
 
         openFileDialog1.InitialDirectory = "."
@@ -66,9 +65,7 @@ Public Class FormMain
 
     Private Sub ButtonPickFile2_Click(sender As System.Object, e As System.EventArgs) Handles ButtonPickFile2.Click
 
-        Dim fileStream As System.IO.Stream = Nothing
         Dim openFileDialog1 As New OpenFileDialog
-        Dim process As New ProcessStartInfo
 
         openFileDialog1.InitialDirectory = "."
         openFileDialog1.Filter = "exe files (*.exe)|*.exe|All files (*.*)|*.*"
