@@ -205,11 +205,9 @@ Public Class FormMain
     Private Sub TimerMain_Tick(sender As System.Object, e As System.EventArgs) Handles TimerMain.Tick
 
         Dim player1pick, player2pick As Integer
-        Dim actionText As String
 
         Dim player1inflicts As Integer = 0
         Dim player2inflicts As Integer = 0
-        Dim temp As Integer
 
         Dim player1healPoint As Integer = 0
         Dim player2healPoint As Integer = 0
@@ -228,8 +226,7 @@ Public Class FormMain
             StopMatch()
             Exit Sub
         End If
-        actionText = getAction(player1pick)
-        AppendTextbox(1, actionText)
+        AppendTextbox(1, getAction(player1pick))
 
         ' Player 2's move is read only after player 1's is accepted. Neither is told anything
         ' until both are in, so neither sees the other's move for the turn.
@@ -245,8 +242,7 @@ Public Class FormMain
             StopMatch()
             Exit Sub
         End If
-        actionText = getAction(player2pick)
-        AppendTextbox(2, actionText)
+        AppendTextbox(2, getAction(player2pick))
 
         'Pick one.
 
@@ -292,8 +288,7 @@ Public Class FormMain
             If Not (player2effect = EFFECT_GLOBE) Then
                 ' Ceiling(Rnd() * 3) gives 1, 2 or 3, so a fireball misses about one time in
                 ' three. A globe stops it entirely.
-                temp = Math.Ceiling(Rnd() * 3)
-                If temp = 2 Then
+                If Math.Ceiling(Rnd() * 3) = 2 Then
                     player1inflicts = 0
                 Else
                     player1inflicts = 15
@@ -321,15 +316,13 @@ Public Class FormMain
             End If
             ' When the roll is 2 the crossbow shooter takes 5 damage, booked in the opponent's
             ' inflicts total.
-            temp = Math.Ceiling(Rnd() * 3)
-            If temp = 2 Then
+            If Math.Ceiling(Rnd() * 3) = 2 Then
                 player2inflicts += 5
             End If
         ElseIf player1pick = HEAL Then
             If player1hasHealing > 0 Then
                 ' Heals 21 to 41 points. Health is not capped at 100 afterwards.
-                temp = Math.Ceiling(Rnd() * 21) + 20
-                player1healPoint = temp
+                player1healPoint = Math.Ceiling(Rnd() * 21) + 20
                 player1hasHealing -= 1
             End If
         End If
@@ -340,38 +333,34 @@ Public Class FormMain
             End If
         ElseIf player2pick = FIREBALL Then
             If Not (player1effect = EFFECT_GLOBE) Then
-                temp = Math.Ceiling(Rnd() * 3)
-                If temp <> 2 Then
+                If Math.Ceiling(Rnd() * 3) <> 2 Then
                     player2inflicts += 15
                 End If
             End If
         ElseIf player2pick = DAGGER Then
-            Dim tempD As Integer = 8
+            Dim daggerDamage As Integer = 8
             If player2effect = EFFECT_STRENGTH Then
-                tempD *= 2
+                daggerDamage *= 2
             End If
             If player1effect = EFFECT_STONESKIN Then
-                tempD /= 2
+                daggerDamage /= 2
             End If
-            player2inflicts += tempD
+            player2inflicts += daggerDamage
         ElseIf player2pick = CROSSBOW Then
-            Dim temp2 As Integer
-            Dim tempC As Integer = 10
+            Dim crossbowDamage As Integer = 10
             If player2effect = EFFECT_STRENGTH Then
-                tempC *= 2
+                crossbowDamage *= 2
             End If
             If player1effect = EFFECT_STONESKIN Then
-                tempC /= 2
+                crossbowDamage /= 2
             End If
-            player2inflicts += tempC
-            temp2 = Math.Ceiling(Rnd() * 3)
-            If temp2 = 2 Then
+            player2inflicts += crossbowDamage
+            If Math.Ceiling(Rnd() * 3) = 2 Then
                 player1inflicts += 5
             End If
         ElseIf player2pick = HEAL Then
             If player2hasHealing > 0 Then
-                temp = Math.Ceiling(Rnd() * 21) + 20
-                player2healPoint = temp
+                player2healPoint = Math.Ceiling(Rnd() * 21) + 20
                 player2hasHealing -= 1
             End If
         End If
