@@ -534,26 +534,26 @@ Public Class FormMain
         End If
     End Sub
 
-    Private Function getAction(player As Integer) As String
-        If player = MISSILE Then
+    Private Function getAction(action As Integer) As String
+        If action = MISSILE Then
             Return "Magic Missile"
-        ElseIf player = FIREBALL Then
+        ElseIf action = FIREBALL Then
             Return "Fireball"
-        ElseIf player = DAGGER Then
+        ElseIf action = DAGGER Then
             Return "Attack with dagger"
-        ElseIf player = CROSSBOW Then
+        ElseIf action = CROSSBOW Then
             Return "Attack with crossbow"
-        ElseIf player = GLOBE Then
+        ElseIf action = GLOBE Then
             Return "Globe of Invulnerability"
-        ElseIf player = STONESKIN Then
+        ElseIf action = STONESKIN Then
             Return "Stoneskin"
-        ElseIf player = HEAL Then
+        ElseIf action = HEAL Then
             Return "Healing potion"
-        ElseIf player = STRENGTH Then
+        ElseIf action = STRENGTH Then
             Return "Strength potion"
         End If
         ' Reached only for values outside 1 to 8, which the tick rejects before calling.
-        Return "Invalid: " + player.ToString
+        Return "Invalid: " + action.ToString
     End Function
 
     Private Sub resetStats()
