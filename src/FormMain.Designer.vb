@@ -29,7 +29,7 @@ Partial Class FormMain
         Me.LabelFileName1 = New System.Windows.Forms.Label()
         Me.LabelFileName2 = New System.Windows.Forms.Label()
         Me.ButtonStart = New System.Windows.Forms.Button()
-        Me.LabelTime = New System.Windows.Forms.Label()
+        Me.LabelMatches = New System.Windows.Forms.Label()
         Me.TextBoxMatches = New System.Windows.Forms.TextBox()
         Me.LabelHealth1 = New System.Windows.Forms.Label()
         Me.LabelHealth2 = New System.Windows.Forms.Label()
@@ -100,15 +100,15 @@ Partial Class FormMain
         Me.ButtonStart.Text = "Start Match"
         Me.ButtonStart.UseVisualStyleBackColor = True
         '
-        'LabelTime
+        'LabelMatches
         '
-        Me.LabelTime.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.LabelTime.AutoSize = True
-        Me.LabelTime.Location = New System.Drawing.Point(388, 68)
-        Me.LabelTime.Name = "LabelTime"
-        Me.LabelTime.Size = New System.Drawing.Size(87, 13)
-        Me.LabelTime.TabIndex = 7
-        Me.LabelTime.Text = "Number of duels:"
+        Me.LabelMatches.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.LabelMatches.AutoSize = True
+        Me.LabelMatches.Location = New System.Drawing.Point(388, 68)
+        Me.LabelMatches.Name = "LabelMatches"
+        Me.LabelMatches.Size = New System.Drawing.Size(87, 13)
+        Me.LabelMatches.TabIndex = 7
+        Me.LabelMatches.Text = "Number of duels:"
         '
         'TextBoxMatches
         '
@@ -316,7 +316,7 @@ Partial Class FormMain
         Me.Controls.Add(Me.LabelHealth2)
         Me.Controls.Add(Me.LabelHealth1)
         Me.Controls.Add(Me.TextBoxMatches)
-        Me.Controls.Add(Me.LabelTime)
+        Me.Controls.Add(Me.LabelMatches)
         Me.Controls.Add(Me.ButtonStart)
         Me.Controls.Add(Me.LabelFileName2)
         Me.Controls.Add(Me.LabelFileName1)
@@ -334,7 +334,7 @@ Partial Class FormMain
     Friend WithEvents LabelFileName1 As System.Windows.Forms.Label
     Friend WithEvents LabelFileName2 As System.Windows.Forms.Label
     Friend WithEvents ButtonStart As System.Windows.Forms.Button
-    Friend WithEvents LabelTime As System.Windows.Forms.Label
+    Friend WithEvents LabelMatches As System.Windows.Forms.Label
     Friend WithEvents TextBoxMatches As System.Windows.Forms.TextBox
     Friend WithEvents LabelHealth1 As System.Windows.Forms.Label
     Friend WithEvents LabelHealth2 As System.Windows.Forms.Label
